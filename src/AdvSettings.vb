@@ -184,6 +184,37 @@ Partial Public Class AdvSettings
     End Set
   End Property
 
+  Public Property AdminPassword() As String
+    Get
+      Return EncryptedSetting("AdminPassword", "ADM")
+    End Get
+    Set(ByVal value As String)
+      EncryptedSetting("AdminPassword", "ADM") = value
+    End Set
+  End Property
+
+  Public Property SubmissionPassword() As String
+    Get
+      Return EncryptedSetting("SubmissionPassword", "SUB")
+    End Get
+    Set(ByVal value As String)
+      EncryptedSetting("SubmissionPassword", "SUB") = value
+    End Set
+  End Property
+
+  Public ReadOnly Property RequireAdminPassword() As Boolean
+    '' No password means none is asked
+    Get
+      Return AdminPassword <> ""
+    End Get
+  End Property
+
+  Public ReadOnly Property RequireSubmissionPassword() As Boolean
+    Get
+      Return SubmissionPassword <> ""
+    End Get
+  End Property
+
   ''' <summary>
   ''' Reads the value named AppRef followed by K under the HKLM key. A missing key or any other
   ''' failure gives "", and a failed write is silently dropped.
@@ -221,6 +252,18 @@ Partial Public Class AdvSettings
       Dim S As String = "0"
       If value Then S = "1"
       Setting(N) = S
+    End Set
+  End Property
+  Protected Property EncryptedSetting(ByVal N As String, ByVal Typ As String) As String
+    '' Kept encrypted with the key of Typ; an empty value stays empty
+    Get
+      Dim E As New Encryptor
+      Dim S As String = Setting(N)
+      Return If(S <> "", E.DecryptString(S, GetEncPwd(Typ)), "")
+    End Get
+    Set(ByVal value As String)
+      Dim E As New Encryptor
+      Setting(N) = If(value <> "", E.EncryptString(value, GetEncPwd(Typ)), "")
     End Set
   End Property
   Protected Property BooleanTestSetting(ByVal N As String) As Boolean

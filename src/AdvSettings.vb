@@ -379,9 +379,9 @@ Partial Public Class AdvSettings
     Set(ByVal Value As String)
       Dim D As XmlDocument = SettingsDoc()
       Dim H As XmlNode = D.SelectSingleNode("HSDRTI")
-      ' If the root element is not HSDRTI, the whole document is cleared and rebuilt. Because
-      ' SettingsDoc returns an empty document when the file cannot be loaded, writing any setting
-      ' then replaces the file with just that one entry.
+      ' If the root element is not HSDRTI, the whole document is cleared and rebuilt. SettingsDoc
+      ' returns an empty document only for a missing or empty file, so writing a setting then
+      ' creates the file with just that one entry.
       If H Is Nothing Then
         If D.DocumentElement IsNot Nothing Then D.RemoveAll()
         H = D.CreateElement("HSDRTI")
@@ -729,24 +729,22 @@ Partial Public Class AdvSettings
   End Function
 
   ''' <summary>
-  ''' Load errors are swallowed and an empty document is returned, so every getter then reads "".
+  ''' A missing or empty file gives an empty document, so every getter then reads "". Any other load
+  ''' error is thrown, so no write replaces a file that could not be read.
   ''' </summary>
   Protected Function SettingsDoc() As XMLDocument
   Dim D As New XMLDocument
   Try
     D.Load(m_UserSettingsFile)
-  Catch ex As Exception
+  Catch ex As Exception When Not File.Exists(m_UserSettingsFile) OrElse FileLen(m_UserSettingsFile) = 0
   End Try
   Return D
   End Function
   ''' <summary>
-  ''' Save errors are ignored, so callers cannot tell whether a setting was kept.
+  ''' Save errors are thrown to the caller, so a setting that was not kept does not pass unseen.
   ''' </summary>
   Protected Function SaveSettingsDoc(ByVal Doc As XmlDocument) As Object
-    Try
-      Doc.Save(m_UserSettingsFile)
-    Catch ex As Exception
-    End Try
+    Doc.Save(m_UserSettingsFile)
     Return Doc
   End Function
 
@@ -803,6 +801,7 @@ Partial Public Class AdvSettings
       ' only after an exception, once its message has been shown.
       V = True
     Catch exp As Exception
+      If X IsNot Nothing Then X.Close()
       MsgBox(exp.Message, MsgBoxStyle.Exclamation, "   Updating Payrolls File")
     End Try
     Return V

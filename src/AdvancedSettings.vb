@@ -154,7 +154,7 @@ Friend Class AdvancedSettings
         ElseIf chkSubmissionPassword.Checked = True AndAlso SubPwd.TextLength < 3 Then
             MsgBox("Please enter a [Submission Password] with a minimum length of 3 characters.", MsgBoxStyle.Information, "   Invalid Password")
             SubPwd.Focus()
-        ElseIf chkUPR.Checked = True And chkSPFile.Checked = True Then
+        ElseIf chkUPR.Visible AndAlso chkUPR.Checked = True And chkSPFile.Checked = True Then
             MsgBox("The [Split Submission Files] and [Use PAYE Ref from import spreadsheet] options cannot both be selected.", MsgBoxStyle.Information, "   Invalid Option")
         ElseIf gbCSV.Visible = True AndAlso ValidDateString(DateFormat.Text) = False Then
             MsgBox("Please enter a valid CSV Date format.  e.g. DD/MM/YYYY, YYYY-MM-DD or DD.MM.YYYY", MsgBoxStyle.Information, "   Invalid Option")

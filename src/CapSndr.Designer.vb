@@ -74,6 +74,7 @@ Partial Class CapSndr
         '
         Me.txtPWD.Location = New System.Drawing.Point(98, 6)
         Me.txtPWD.Name = "txtPWD"
+        Me.txtPWD.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
         Me.txtPWD.Size = New System.Drawing.Size(185, 20)
         Me.txtPWD.TabIndex = 1
         '

@@ -11,7 +11,8 @@ Friend Class EndOfYearProcess
 
     ''' <summary>
     ''' The file is loaded twice. The untouched copy becomes the archive and the pruned copy
-    ''' replaces the current file. Errors are shown in a message box instead of being thrown.
+    ''' replaces the current file. Errors are shown in a message box instead of being thrown, and
+    ''' then False is returned.
     ''' </summary>
     Public Function ProcessEndOfYear() As Boolean
         Dim TaxYrEnd As Date = GetPreTaxYrEndDate()
@@ -34,6 +35,7 @@ Friend Class EndOfYearProcess
             SaveFS(PayrollsDoc2, PayrollsFS)
             PayrollsFS.Close()
             ArchivePRFS.Close()
+            Return True
         Catch ex As Exception
             If (ArchivePRFS IsNot Nothing) Then ArchivePRFS.Close()
             If (PayrollsFS IsNot Nothing) Then PayrollsFS.Close()
@@ -100,9 +102,9 @@ Friend Class EndOfYearProcess
     Protected Sub ProcessCurrFile(ByRef Doc As XmlDocument, ByVal Dt As String)
         'Employments - leavers
         Dim EmploymentXP As New StringBuilder
-        ' XPath compares both sides numerically, so a missing date is never removed. One matching
-        ' payment is enough to remove the whole Employment.
-        EmploymentXP.AppendFormat("Payrolls/Payroll/Employees/Employee/Employment[translate(Payment/PmtDate,'-','')<='{0}']", Dt)
+        ' XPath compares both sides numerically, so a missing date is never removed. Only a leaver's
+        ' Employment is removed, and only when none of its payments is dated after the tax year end.
+        EmploymentXP.AppendFormat("Payrolls/Payroll/Employees/Employee[translate(EmployeeDetails/Employment/LeavingDate,'-','')<='{0}']/Employment[translate(Payment/PmtDate,'-','')<='{0}' and not(Payment[translate(PmtDate,'-','')>'{0}'])]", Dt)
         DeleteNodes(Doc, EmploymentXP.ToString)
         'Employees - leavers
         Dim EmployeeXP As New StringBuilder

@@ -5,7 +5,13 @@ Public Class CredentialTests
   Public Sub PromptForDetailsGivesTheSenderIDAndPassword()
     A.ReqSenderID = True
     A.ReqSenderPassword = True
-    Assert.True(New Driver(Driver.Press("OKBtn", "txtID", "ID1", "txtPWD", "PW1")).Run(AddressOf A.PromptForDetails))
+    Dim Mask As Char
+    Dim D As New Driver(Sub(F)
+                          Mask = CType(F.Controls.Find("txtPWD", True)(0), TextBox).PasswordChar
+                          Driver.Press("OKBtn", "txtID", "ID1", "txtPWD", "PW1")(F)
+                        End Sub)
+    Assert.True(D.Run(AddressOf A.PromptForDetails))
+    Assert.Equal("*"c, Mask)
     Assert.Equal("ID1", A.SenderID)
     Assert.Equal("PW1", A.SenderPassword)
   End Sub

@@ -54,15 +54,23 @@ Public Class StoreTests
     Assert.DoesNotContain("ShowBACSXRefBtn", IO.File.ReadAllText(File))
   End Sub
 
-  <Theory>
-  <InlineData("not xml")>
-  <InlineData("<Other><NoRecsPerBatch>5</NoRecsPerBatch></Other>")>
-  Public Sub AnUnreadableFileGivesDefaultsAndAWriteReplacesIt(ByVal Content As String)
-    IO.File.WriteAllText(File, Content)
+  <Fact>
+  Public Sub AForeignFileGivesDefaultsAndAWriteReplacesIt()
+    IO.File.WriteAllText(File, "<Other><NoRecsPerBatch>5</NoRecsPerBatch></Other>")
     Dim A As New GalraNex.AdvSettings("RTIPRO1", File, "", False)
     Assert.Equal(100, A.NoRecPerBatch)
     Assert.Equal("YYYY-MM-DD", A.DateFormat)
     A.IgnoreFormat = True
     Assert.Equal("<HSDRTI><IgnoreFormat>1</IgnoreFormat></HSDRTI>", IO.File.ReadAllText(File).Replace(" ", "").Replace(vbLf, "").Replace(vbCr, ""))
+  End Sub
+
+  <Fact>
+  Public Sub AFileThatCannotBeReadIsNotTakenAsEmptyNorReplaced()
+    Dim Content As String = "<HSDRTI><AdvancedSettings><ReqID>1</ReqID>"
+    IO.File.WriteAllText(File, Content)
+    Dim A As New GalraNex.AdvSettings("RTIPRO1", File, "", False)
+    Assert.Throws(Of Xml.XmlException)(Function() A.ReqSenderID)
+    Assert.Throws(Of Xml.XmlException)(Sub() A.IgnoreFormat = True)
+    Assert.Equal(Content, IO.File.ReadAllText(File))
   End Sub
 End Class

@@ -5,13 +5,7 @@ Public Class CredentialTests
   Public Sub PromptForDetailsGivesTheSenderIDAndPassword()
     A.ReqSenderID = True
     A.ReqSenderPassword = True
-    Dim Mask As Char
-    Dim D As New Driver(Sub(F)
-                          Mask = CType(F.Controls.Find("txtPWD", True)(0), TextBox).PasswordChar
-                          Driver.Press("OKBtn", "txtID", "ID1", "txtPWD", "PW1")(F)
-                        End Sub)
-    Assert.True(D.Run(AddressOf A.PromptForDetails))
-    Assert.Equal("*"c, Mask)
+    Assert.True(New Driver(Driver.Press("OKBtn", "txtID", "ID1", "txtPWD", "PW1")).Run(AddressOf A.PromptForDetails))
     Assert.Equal("ID1", A.SenderID)
     Assert.Equal("PW1", A.SenderPassword)
   End Sub
@@ -21,12 +15,15 @@ Public Class CredentialTests
     A.ReqSenderID = True
     A.ReqSenderPassword = True
     Dim Title As String = ""
+    Dim Mask As Char
     Dim D As New Driver(Sub(F)
                           Title = F.Text.Trim()
+                          Mask = CType(F.Controls.Find("txtPWD", True)(0), TextBox).PasswordChar
                           Driver.Press("OKBtn", "txtID", "N1", "txtPWD", "NP1")(F)
                         End Sub)
     Assert.True(D.Run(AddressOf A.PromptForNESTDetails))
     Assert.Equal("Enter NEST Credentials", Title)
+    Assert.Equal("*"c, Mask)
     Assert.Equal("N1", A.NESTSenderID)
     Assert.Equal("NP1", A.NESTSenderPassword)
   End Sub

@@ -13,12 +13,12 @@ Public Class EndOfYearTests
                          String.Format(Employee, Old, PaidNow) & "</Employees></Payroll></Payrolls>")
     Dim Done As Boolean
     Call New Driver(Sub(F)
-                 Done = CObj(F).ProcEOY.Invoke()
-                 F.Close()
-               End Sub).Run(Function()
-                              Call New GalraNex.AdvSettings("RTIPRO1", Driver.NewFile(), File, False).DisplaySettingsScreen()
-                              Return True
-                            End Function)
+                      Done = CObj(F).ProcEOY.Invoke()
+                      F.Close()
+                    End Sub).Run(Function()
+                                   Call New GalraNex.AdvSettings("RTIPRO1", Driver.NewFile(), File, False).DisplaySettingsScreen()
+                                   Return True
+                                 End Function)
     Assert.True(Done)
     Dim Live As New Xml.XmlDocument
     Live.Load(File)

@@ -5,7 +5,7 @@ Imports System.IO
 Friend Class Encryptor
     Function EncryptString(V As String, Key As String) As String
         Dim Enc As New Encryption
-        Return Enc.EncrpytData(V, Key)
+        Return Enc.EncryptData(V, Key)
     End Function
 
     Function DecryptString(V As String, Key As String) As String
@@ -21,11 +21,11 @@ Friend Class Encryptor
     End Function
 
     Protected Class Encryption
-        Protected IV() As Byte = {0, 1, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11, 12}
+        Protected Salt() As Byte = {0, 1, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11, 12}
 
-        Public Function EncrpytData(ByVal ClearText As String, ByVal Pwd As String) As String
+        Public Function EncryptData(ByVal ClearText As String, ByVal Pwd As String) As String
             Dim Bytes() As Byte = Encoding.Unicode.GetBytes(ClearText)
-            Dim key As New Rfc2898DeriveBytes(Pwd, IV)
+            Dim key As New Rfc2898DeriveBytes(Pwd, Salt)
             Return Convert.ToBase64String(EncryptByte(Bytes, key.GetBytes(32), key.GetBytes(16)))
         End Function
         Protected Function EncryptByte(ByVal ClearData As Byte(), ByVal Key As Byte(), ByVal IV() As Byte) As Byte()
@@ -41,8 +41,8 @@ Friend Class Encryptor
 
         Public Function DecryptData(ByVal CipherText As String, ByVal Pwd As String) As String
             Dim CipherBytes() As Byte = Convert.FromBase64String(CipherText)
-            Dim KEY As New Rfc2898DeriveBytes(Pwd, IV)
-            Dim ClearBytes() As Byte = DecryptByte(CipherBytes, KEY.GetBytes(32), KEY.GetBytes(16))
+            Dim key As New Rfc2898DeriveBytes(Pwd, Salt)
+            Dim ClearBytes() As Byte = DecryptByte(CipherBytes, key.GetBytes(32), key.GetBytes(16))
             Return Encoding.Unicode.GetString(ClearBytes)
         End Function
 

@@ -59,7 +59,7 @@ Partial Public Class AdvSettings
   '' Set true to set up server to return info from specified test file
   Public Property SERVSTAT() As String
     Get
-      Dim S As String = TESTSetting("ServerStatus")
+      Dim S As String = TestSetting("ServerStatus")
       ' Any stored value other than "" or "0" reads as "1", so "2" becomes "1". Off is always
       ' returned as "".
       If S = "" Or S = "0" Then S = "" Else S = "1"
@@ -69,7 +69,7 @@ Partial Public Class AdvSettings
       Dim S As String
       ' Off is stored as "", not "0". Any other input is stored as "1".
       S = IIf(value = "" Or value = "0", "", "1")
-      TESTSetting("ServerStatus") = S
+      TestSetting("ServerStatus") = S
     End Set
   End Property
 
@@ -78,11 +78,11 @@ Partial Public Class AdvSettings
   ''' </summary>
   Public Property TESTINLIVE() As String '-2013/08/09
     Get
-      Dim s As String = TESTSetting("TestInLive")
+      Dim s As String = TestSetting("TestInLive")
       TESTINLIVE = s
     End Get
     Set(ByVal value As String)
-      TESTSetting("TestInLive") = value
+      TestSetting("TestInLive") = value
     End Set
   End Property
 
@@ -686,11 +686,10 @@ Partial Public Class AdvSettings
 
   Public Sub DisplaySettingsScreen()
     Dim S As New AdvancedSettings
-    ' This local variable hides the EOY property. The delegate binds the process to the
-    ' PayrollsFile value held when the screen opens.
-    Dim EOY As New EndOfYearProcess(PayrollsFile)
+    ' The delegate binds the process to the PayrollsFile value held when the screen opens.
+    Dim EOYProcess As New EndOfYearProcess(PayrollsFile)
     S.Ptr = Me
-    S.ProcEOY = New Delegates.EndOfYearProcess(AddressOf EOY.ProcessEndOfYear)
+    S.ProcEOY = New Delegates.EndOfYearProcess(AddressOf EOYProcess.ProcessEndOfYear)
     S.ShowDialog()
   End Sub
 
@@ -732,8 +731,8 @@ Partial Public Class AdvSettings
   ''' A missing or empty file gives an empty document, so every getter then reads "". Any other load
   ''' error is thrown, so no write replaces a file that could not be read.
   ''' </summary>
-  Protected Function SettingsDoc() As XMLDocument
-  Dim D As New XMLDocument
+  Protected Function SettingsDoc() As XmlDocument
+  Dim D As New XmlDocument
   Try
     D.Load(m_UserSettingsFile)
   Catch ex As Exception When Not File.Exists(m_UserSettingsFile) OrElse FileLen(m_UserSettingsFile) = 0
@@ -762,7 +761,7 @@ Partial Public Class AdvSettings
   Public Function EncrpytPayrollsFile() As Boolean
     '' Encrypt all sender details in the Payroll file
     Dim X As FileStream = Nothing
-    Dim N As XMLNodeList = Nothing
+    Dim N As XmlNodeList = Nothing
     Dim V As Boolean = False
     Try
       If My.Computer.FileSystem.FileExists(m_PayrollsFile) Then
@@ -770,7 +769,7 @@ Partial Public Class AdvSettings
         ' process can change it between reading and rewriting.
         X = New FileStream(m_PayrollsFile, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
         Dim I As Integer
-        Dim D As XMLDocument = New XmlDocument
+        Dim D As XmlDocument = New XmlDocument
         D.Load(X)
         ' Each plain SenderID is replaced by an EncSenderID element in the same Payroll. A second
         ' run finds no plain elements, so values already encrypted are never encrypted again.

@@ -226,13 +226,11 @@ Friend Class AdvancedSettings
     End Sub
 
     Private Sub SetSP()
-        ' Checked True converts to -1 and False to 0, so the box is read-only exactly when the
-        ' checkbox is unchecked.
-        SubPwd.ReadOnly = (chkSubmissionPassword.Checked) = 0
+        SubPwd.ReadOnly = chkSubmissionPassword.Checked = False
     End Sub
 
     Private Sub SetAP()
-        AdminPwd.ReadOnly = (chkAdminPassword.Checked) = 0
+        AdminPwd.ReadOnly = chkAdminPassword.Checked = False
     End Sub
 
     Private Sub chkSPFile_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkSPFile.CheckedChanged

@@ -17,8 +17,8 @@ Friend Class AdvancedSettings
             Dim BACS As Boolean = m_Ptr.BACS
             chkIncBACCrossRef.Visible = BACS
             chkIncBACCrossRef.Enabled = m_Ptr.BACSEnabled
-            chkSS.CheckState = CType(IIf(m_Ptr.SERVSTAT = "1", System.Windows.Forms.CheckState.Checked, System.Windows.Forms.CheckState.Unchecked), CheckState)
-            chkTIL.CheckState = CType(IIf(m_Ptr.TESTINLIVE = "1", System.Windows.Forms.CheckState.Checked, System.Windows.Forms.CheckState.Unchecked), CheckState)
+            chkSS.CheckState = IIf(m_Ptr.SERVSTAT = "1", System.Windows.Forms.CheckState.Checked, System.Windows.Forms.CheckState.Unchecked)
+            chkTIL.CheckState = IIf(m_Ptr.TESTINLIVE = "1", System.Windows.Forms.CheckState.Checked, System.Windows.Forms.CheckState.Unchecked)
             chkUPR.Checked = m_Ptr.UsePAYERefFromSS
             chkIDF.Checked = m_Ptr.IgnoreFormat
             DateFormat.Text = m_Ptr.DateFormat

@@ -25,6 +25,13 @@ Public Class Driver
     End Try
   End Function
 
+  Sub Run(ByVal Job As Action)
+    Run(Function()
+          Job()
+          Return True
+        End Function)
+  End Sub
+
   Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
     If Application.OpenForms.Count = 0 Then Return
     Dim F As Form = Application.OpenForms(Application.OpenForms.Count - 1)

@@ -15,10 +15,7 @@ Public Class EndOfYearTests
     Call New Driver(Sub(F)
                       Done = CObj(F).ProcEOY.Invoke()
                       F.Close()
-                    End Sub).Run(Function()
-                                   Call New GalraNex.AdvSettings("RTIPRO1", Driver.NewFile(), File, False).DisplaySettingsScreen()
-                                   Return True
-                                 End Function)
+                    End Sub).Run(AddressOf New GalraNex.AdvSettings("RTIPRO1", Driver.NewFile(), File, False).DisplaySettingsScreen)
     Assert.True(Done)
     Dim Live As New Xml.XmlDocument
     Live.Load(File)

@@ -3,10 +3,7 @@ Public Class ScreenTests
 
   Private Function Show(ByVal AppRef As String, ByVal ParamArray Steps() As Action(Of Form)) As Driver
     Dim D As New Driver(Steps)
-    D.Run(Function()
-            Call New GalraNex.AdvSettings(AppRef, File, "", False).DisplaySettingsScreen()
-            Return True
-          End Function)
+    D.Run(AddressOf New GalraNex.AdvSettings(AppRef, File, "", False).DisplaySettingsScreen)
     Return D
   End Function
 
